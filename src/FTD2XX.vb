@@ -3,7 +3,7 @@ Module FTD2XX
     ' Shared state of the open device and the last call.
     Public FT_Status As Integer
     Public FT_Handle As IntPtr
-    Public FT_Serial_Number As String
+    Public FT_Serial_Number As String = ""
     Public FT_Description As String
     Public FT_RxQ_Bytes As Integer
 

@@ -31,7 +31,7 @@ Public Class DalroDorTests
 
     Private Sub MessageCloser_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles MessageCloser.Tick
         For Each Open As Form In Application.OpenForms
-            If Open IsNot Shown Then
+            If TypeOf Open IsNot Global.DalroDor.DalroDor Then
                 Messages.Add(Open.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Open))
                 Open.Close()
                 Exit For
@@ -40,6 +40,7 @@ Public Class DalroDorTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        MessageCloser.Stop()
         If Shown IsNot Nothing Then Shown.Close()
     End Sub
 
@@ -54,11 +55,60 @@ Public Class DalroDorTests
         Assert.Empty(Messages)
     End Sub
 
+    ' Ticks these relays/outputs (1 to 8) alone and presses Set.
+    Private Sub SetRelays(ByVal ParamArray outputs() As Integer)
+        For Index As Integer = 0 To 7
+            Part("SetBits").SetItemChecked(Index, Array.IndexOf(outputs, Index + 1) >= 0)
+        Next
+        Part("SetUSB").PerformClick()
+    End Sub
+
+    ' Reads with "Read Inputs" or "Relay Status" and returns the LEDs.
+    Private Function Read(ByVal choice As String) As String
+        Part(choice).Checked = True
+        Part("ReadUSB").PerformClick()
+        Return Lights()
+    End Function
+
     <Fact>
-    Public Sub StartWithNoBoardSaysSoAndStaysOpen()
+    Public Sub SetThenRelayStatusLightsTheTickedRelays()
+        Start("SET1,USB Relay Board,0")
+        SetRelays(1, 3)
+        Assert.Equal("10100000", Read("RelayStatus"))
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ReadInputsLightsTheBoardInputs()
+        Start("INPUTS1,USB Relay Board,165")
+        Assert.Equal("10100101", Read("ReadInputs"))
+    End Sub
+
+    <Fact>
+    Public Sub ChosenBoardIsTheOneSetAndRead()
+        Start("CHOSEN1,USB Relay Board,1;CHOSEN2,USB Relay Board,128")
+        Part("DeviceList").SelectedIndex = 1
+        SetRelays(2)
+        Assert.Equal("01000000", Read("RelayStatus"))
+        Assert.Equal("00000001", Read("ReadInputs"))
+        Part("DeviceList").SelectedIndex = 0
+        Assert.Equal("00000000", Read("RelayStatus"))
+    End Sub
+
+    <Fact>
+    Public Sub BoardThatCannotBeOpenedFailsAndKeepsItsRelays()
+        ' None connected: the start says so, the window stays open, and Set can't open a board.
         Start("")
-        Assert.Equal({"No Device Connected"}, Messages)
         Assert.True(Shown.Visible)
-        Assert.Equal(0, Part("DeviceList").Items.Count)
+        SetRelays(1)
+        Assert.Equal({"No Device Connected", "Failed to open device."}, Messages)
+        ' Gone since the list was made.
+        Start("GONE1,USB Relay Board,0")
+        Messages.Clear()
+        Environment.SetEnvironmentVariable("FTD2XX_BOARDS", "")
+        SetRelays(1)
+        Assert.Equal({"Failed to open device."}, Messages)
+        Environment.SetEnvironmentVariable("FTD2XX_BOARDS", "GONE1,USB Relay Board,0")
+        Assert.Equal("00000000", Read("RelayStatus"))
     End Sub
 End Class

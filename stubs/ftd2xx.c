@@ -152,8 +152,7 @@ int FT_Purge(void *handle, unsigned int mask)
    the relays and "i0" with the inputs, as the command, CR LF, the value in decimal, CR LF. */
 static void carry_out(port *port)
 {
-    board boards[MAX_BOARDS];
-    int count = list_boards(boards), index, value, room, length;
+    int value, room, length;
 
     if (port->command[0] == 'r') {
         *relays_of(port->serial) = atoi(port->command + 1);
@@ -161,9 +160,12 @@ static void carry_out(port *port)
     }
     if (strcmp(port->command, "s0") == 0)
         value = *relays_of(port->serial);
-    else if (strcmp(port->command, "i0") == 0)
-        value = (index = find_board(boards, count, port->serial)) < 0 ? 0 : boards[index].inputs;
-    else
+    else if (strcmp(port->command, "i0") == 0) {
+        board boards[MAX_BOARDS];
+        int index = find_board(boards, list_boards(boards), port->serial);
+
+        value = index < 0 ? 0 : boards[index].inputs;
+    } else
         return;
     room = sizeof port->answers - port->answer_length;
     length = snprintf(port->answers + port->answer_length, room, "%s\r\n%d\r\n", port->command, value);

@@ -17,30 +17,35 @@ Public Class DalroDor
         ' Reset USB device
         FT_Status = FT_ResetDevice(FT_Handle)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
            Exit Sub
         End If
 
         ' Purge USB receive and transmit buffers.
         FT_Status = FT_Purge(FT_Handle, 3)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
         ' Set USB baud rate to 9600.
         FT_Status = FT_SetBaudRate(FT_Handle, 9600)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
         ' Setup data characteristic.
         FT_Status = FT_SetDataCharacteristics(FT_Handle, FT_BITS_8, FT_STOP_BITS_1, FT_PARITY_NONE)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
         ' Set flow control: Disable Flow Control, Xon(0x11)/Xoff(0x13) Character = 0.
         FT_Status = FT_SetFlowControl(FT_Handle, FT_FLOW_NONE, 0, 0)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
@@ -57,6 +62,7 @@ Public Class DalroDor
         ' removes the leading space that Str puts before a non-negative number.
         FT_Status = FT_Write_String(FT_Handle, ToSend, Len(ToSend), BytesWritten)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
@@ -66,6 +72,7 @@ Public Class DalroDor
         ' Check the receive buffer.
         FT_Status = FT_GetQueueStatus(FT_Handle, FT_RxQ_Bytes)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
@@ -73,6 +80,7 @@ Public Class DalroDor
         Dim RXBUFF As String : RXBUFF = Space(FT_RxQ_Bytes + 1)
         FT_Status = FT_Read_String(FT_Handle, RXBUFF, FT_RxQ_Bytes, NumBytesRead)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
@@ -176,30 +184,35 @@ Public Class DalroDor
         ' Reset USB device
         FT_Status = FT_ResetDevice(FT_Handle)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
         ' Purge USB receive and transmit buffers.
         FT_Status = FT_Purge(FT_Handle, 3)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
         ' Set USB baud rate to 9600.
         FT_Status = FT_SetBaudRate(FT_Handle, 9600)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
         ' Setup data characteristic.
         FT_Status = FT_SetDataCharacteristics(FT_Handle, FT_BITS_8, FT_STOP_BITS_1, FT_PARITY_NONE)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
         ' Set flow control: Disable Flow Control, Xon(0x11)/Xoff(0x13) Character = 0.
         FT_Status = FT_SetFlowControl(FT_Handle, FT_FLOW_NONE, 0, 0)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
@@ -216,6 +229,7 @@ Public Class DalroDor
         ' Send Data
         FT_Status = FT_Write_String(FT_Handle, TextToSend, Len(TextToSend), BytesWritten)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
@@ -225,12 +239,14 @@ Public Class DalroDor
         ' Check the receive buffer.
         FT_Status = FT_GetQueueStatus(FT_Handle, FT_RxQ_Bytes)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 
         Dim RXBuff As String = Space(FT_RxQ_Bytes + 1)
         FT_Status = FT_Read_String(FT_Handle, RXBuff, FT_RxQ_Bytes, NumBytesRead)
         If (FT_Status <> FT_OK) Then
+            FT_Close(FT_Handle)
             Exit Sub
         End If
 

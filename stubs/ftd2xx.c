@@ -3,7 +3,8 @@
    name that Mono probes for "FTD2XX.DLL".
    The boards come from the environment variable FTD2XX_BOARDS, read at each call: for each
    board "serial,description,inputs" (inputs: the board's input byte in decimal), boards
-   separated by ";". Unset or empty: no board connected. */
+   separated by ";". Unset or empty: no board connected. As with the driver, a board opens once
+   until it is closed, and one taken out of the list while open fails its calls. */
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -11,6 +12,8 @@
 #define FT_OK 0
 #define FT_INVALID_HANDLE 1
 #define FT_DEVICE_NOT_FOUND 2
+#define FT_DEVICE_NOT_OPENED 3
+#define FT_IO_ERROR 4
 #define FT_INSUFFICIENT_RESOURCES 5
 #define FT_INVALID_PARAMETER 6
 #define FT_LIST_NUMBER_ONLY 0x80000000u
@@ -98,9 +101,15 @@ static port *port_of(void *handle)
     return index < MAX_BOARDS && ports[index].open ? &ports[index] : NULL;
 }
 
+/* FT_OK for an open board that is still connected; one taken out of the list fails. */
 static int checked(void *handle)
 {
-    return port_of(handle) ? FT_OK : FT_INVALID_HANDLE;
+    port *port = port_of(handle);
+    board boards[MAX_BOARDS];
+
+    if (!port)
+        return FT_INVALID_HANDLE;
+    return find_board(boards, list_boards(boards), port->serial) < 0 ? FT_IO_ERROR : FT_OK;
 }
 
 int FT_OpenEx(void *serial, unsigned int flags, void **handle)
@@ -112,6 +121,9 @@ int FT_OpenEx(void *serial, unsigned int flags, void **handle)
         return FT_INVALID_PARAMETER;
     if (index < 0)
         return FT_DEVICE_NOT_FOUND;
+    for (slot = 0; slot < MAX_BOARDS; slot++)
+        if (ports[slot].open && strcmp(ports[slot].serial, boards[index].serial) == 0)
+            return FT_DEVICE_NOT_OPENED;
     for (slot = 0; slot < MAX_BOARDS && ports[slot].open; slot++)
         ;
     if (slot == MAX_BOARDS)
@@ -141,9 +153,10 @@ int FT_SetFlowControl(void *handle, unsigned short flow, unsigned char xon, unsi
 int FT_Purge(void *handle, unsigned int mask)
 {
     port *port = port_of(handle);
+    int status = checked(handle);
 
-    if (!port)
-        return FT_INVALID_HANDLE;
+    if (status != FT_OK)
+        return status;
     port->command_length = port->answer_length = 0;
     return FT_OK;
 }
@@ -177,9 +190,10 @@ int FT_Write(void *handle, const char *buffer, unsigned int count, unsigned int 
 {
     port *port = port_of(handle);
     unsigned int index;
+    int status = checked(handle);
 
-    if (!port)
-        return FT_INVALID_HANDLE;
+    if (status != FT_OK)
+        return status;
     for (index = 0; index < count; index++) {
         if (buffer[index] != '\r') {
             if (port->command_length < (int)sizeof port->command - 1)
@@ -197,9 +211,10 @@ int FT_Write(void *handle, const char *buffer, unsigned int count, unsigned int 
 int FT_GetQueueStatus(void *handle, unsigned int *count)
 {
     port *port = port_of(handle);
+    int status = checked(handle);
 
-    if (!port)
-        return FT_INVALID_HANDLE;
+    if (status != FT_OK)
+        return status;
     *count = port->answer_length;
     return FT_OK;
 }
@@ -207,9 +222,10 @@ int FT_GetQueueStatus(void *handle, unsigned int *count)
 int FT_Read(void *handle, char *buffer, unsigned int count, unsigned int *returned)
 {
     port *port = port_of(handle);
+    int status = checked(handle);
 
-    if (!port)
-        return FT_INVALID_HANDLE;
+    if (status != FT_OK)
+        return status;
     if (count > (unsigned int)port->answer_length)
         count = port->answer_length;
     memcpy(buffer, port->answers, count);

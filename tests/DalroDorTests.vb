@@ -70,11 +70,29 @@ Public Class DalroDorTests
         Return Lights()
     End Function
 
+    ' Presses the button and takes the boards out of the list 50 ms later, during the form's
+    ' 100 ms wait for the answer; then puts them back.
+    Private Sub Unplugged(ByVal boards As String, ByVal button As String)
+        Dim Unplug As New Threading.Thread(Sub()
+                                               Threading.Thread.Sleep(50)
+                                               Environment.SetEnvironmentVariable("FTD2XX_BOARDS", "")
+                                           End Sub)
+        Unplug.Start()
+        Part(button).PerformClick()
+        Unplug.Join()
+        Environment.SetEnvironmentVariable("FTD2XX_BOARDS", boards)
+    End Sub
+
     <Fact>
     Public Sub SetThenRelayStatusLightsTheTickedRelays()
         Start("SET1,USB Relay Board,0")
         SetRelays(1, 3)
         Assert.Equal("10100000", Read("RelayStatus"))
+        ' Unplugged while Set or Read waits for the answer: the board opens again once it is back.
+        Unplugged("SET1,USB Relay Board,0", "SetUSB")
+        Unplugged("SET1,USB Relay Board,0", "ReadUSB")
+        SetRelays(2)
+        Assert.Equal("01000000", Read("RelayStatus"))
         Assert.Empty(Messages)
     End Sub
 

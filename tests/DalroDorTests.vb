@@ -72,7 +72,8 @@ Public Class DalroDorTests
 
     ' Presses the button and takes the boards out of the list 50 ms later, during the form's
     ' 100 ms wait for the answer; then puts them back.
-    Private Sub Unplugged(ByVal boards As String, ByVal button As String)
+    Private Sub Unplugged(ByVal button As String)
+        Dim Boards As String = Environment.GetEnvironmentVariable("FTD2XX_BOARDS")
         Dim Unplug As New Threading.Thread(Sub()
                                                Threading.Thread.Sleep(50)
                                                Environment.SetEnvironmentVariable("FTD2XX_BOARDS", "")
@@ -80,7 +81,7 @@ Public Class DalroDorTests
         Unplug.Start()
         Part(button).PerformClick()
         Unplug.Join()
-        Environment.SetEnvironmentVariable("FTD2XX_BOARDS", boards)
+        Environment.SetEnvironmentVariable("FTD2XX_BOARDS", Boards)
     End Sub
 
     <Fact>
@@ -89,8 +90,8 @@ Public Class DalroDorTests
         SetRelays(1, 3)
         Assert.Equal("10100000", Read("RelayStatus"))
         ' Unplugged while Set or Read waits for the answer: the board opens again once it is back.
-        Unplugged("SET1,USB Relay Board,0", "SetUSB")
-        Unplugged("SET1,USB Relay Board,0", "ReadUSB")
+        Unplugged("SetUSB")
+        Unplugged("ReadUSB")
         SetRelays(2)
         Assert.Equal("01000000", Read("RelayStatus"))
         Assert.Empty(Messages)

@@ -53,7 +53,7 @@ Public Class DalroDor
         For Each Index In SetBits.CheckedIndices
             ' Checked index n (0 to 7) adds bit weight 2^n, so ticking the first and third items
             ' gives 1 + 4 = 5; no ticks leaves 0.
-            Value = Value + (2 ^ Val(Index.ToString))
+            Value = Value + (2 ^ Index)
         Next
 
         ' Send Data

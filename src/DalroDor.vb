@@ -99,9 +99,8 @@ Public Class DalroDor
         Dim TempBuff As String
         Dim DeviceNames As String = vbNullChar
 
-        ' Int32.MinValue has the bit pattern 0x80000000, which asks the D2XX list call for the
-        ' device count only.
-        FT_Status = FT_GetNumberOfDevices(Num, DeviceNames, Int32.MinValue)
+        ' &H80000000 asks the D2XX list call for the device count only.
+        FT_Status = FT_GetNumberOfDevices(Num, DeviceNames, &H80000000)
         If (FT_Status <> FT_OK) Then
             Exit Sub
         End If

@@ -15,8 +15,8 @@ Module FTD2XX
     Public Const FT_FLOW_NONE As Short = 0
 
     ' FT_ListDevices with the count flag (&H80000000) or with a list-by-index flag and a field.
-    Public Declare Function FT_GetNumberOfDevices Lib "FTD2XX.DLL" Alias "FT_ListDevices" (ByRef arg1 As Integer, ByVal arg2 As String, ByVal dwFlags As Integer) As Integer
-    Public Declare Function FT_GetDeviceString Lib "FTD2XX.DLL" Alias "FT_ListDevices" (ByVal arg1 As IntPtr, ByVal arg2 As String, ByVal dwFlags As Integer) As Integer
+    Public Declare Function FT_GetNumberOfDevices Lib "FTD2XX.DLL" Alias "FT_ListDevices" (ByRef lngNumDevices As Integer, ByVal lpszBuffer As String, ByVal lngFlags As Integer) As Integer
+    Public Declare Function FT_GetDeviceString Lib "FTD2XX.DLL" Alias "FT_ListDevices" (ByVal lngDeviceIndex As IntPtr, ByVal lpszBuffer As String, ByVal lngFlags As Integer) As Integer
 
     Public Declare Function FT_OpenBySerialNumber Lib "FTD2XX.DLL" Alias "FT_OpenEx" (ByVal SerialNumber As String, ByVal lngFlags As Integer, ByRef lngHandle As IntPtr) As Integer
     Public Declare Function FT_Close Lib "FTD2XX.DLL" (ByVal lngHandle As IntPtr) As Integer
